@@ -6,8 +6,7 @@ Friend Class DeSmuMe
 
     Public Shared ReadOnly Property EmptyIntArray() As Integer()
         Get
-            Dim ReturnArray As Integer() = {}
-            Return ReturnArray
+            Return New Integer() {}
         End Get
     End Property
 
@@ -84,8 +83,7 @@ Public Class Formats
             Dim returnlist As New List(Of SaveFormat)
             ' Each read builds a new instance, so settable properties such as Filename are not
             ' shared between returned lists.
-            Dim D As New DeSmuMe()
-            returnlist.Add(D)
+            returnlist.Add(New DeSmuMe())
             Return returnlist
         End Get
     End Property
